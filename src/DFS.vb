@@ -22,7 +22,8 @@ Public Class DFS
     Private Sub DFS_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' We have closed main form explicitly, so complete the pending jobs and close the Application
         CheckPendingJobs()
-        Application.Exit()
+        ' Application.Exit closes the forms again; Mono, unlike .NET, would recurse here.
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
     Private Sub DFS_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -125,7 +126,7 @@ Public Class DFS
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         Try
-            System.Diagnostics.Process.Start(helper.GetAppInstallFolderPath() & "\" & "Dropbox Folder Sync Help.pdf")
+            helper.OpenDocument(helper.GetAppInstallFolderPath() & "\" & "Dropbox Folder Sync Help.pdf")
         Catch ex As Exception
             MsgBox("Help file not found! Refer our website", vbExclamation)
         End Try
@@ -137,7 +138,7 @@ Public Class DFS
 
     Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
         Try
-            System.Diagnostics.Process.Start(helper.GetAppDataPath() & "\log.txt")
+            helper.OpenDocument(helper.GetAppDataPath() & "\log.txt")
         Catch ex As Exception
             MsgBox("Log file not found! Try Reinstalling the application", vbExclamation)
         End Try

@@ -1,5 +1,3 @@
-Imports Dropbox_Folder_Sync
-
 Public Class HelperTests
 
     <Fact>

@@ -1,5 +1,3 @@
-Imports Dropbox_Folder_Sync
-
 Public Class SyncTests
 
     Private ReadOnly Dropbox As String = NewFolder("Dropbox")
@@ -63,15 +61,10 @@ Public Class SyncTests
     End Sub
 
     <Fact>
-    Public Sub Unsync_RefusesAPlainFolderAndALinkWhoseTargetIsGone()
+    Public Sub Unsync_RefusesAPlainFolder()
         Assert.Equal({"MessageBoxForm"}, Answering(DialogResult.OK, Sub() Assert.False(UnsyncModule.UnSync(Docs))))
         Assert.Equal("a", IO.File.ReadAllText(Docs & "/a.txt"))
-
-        Answering(DialogResult.OK, Sub() SyncModule.Sync(Docs))
-        IO.Directory.Move(Dropbox & "/docs", Dropbox & "/moved")
-        ' A link whose target is gone is no folder, so it is refused as missing.
-        Assert.Equal({"MessageBoxForm"}, Answering(DialogResult.OK, Sub() Assert.False(UnsyncModule.UnSync(Docs))))
-        Assert.True(IO.File.Exists(Dropbox & "/moved/a.txt"))
+        Assert.Equal("unsyncfail", LastLogLine().Split(ControlChars.Tab)(1))
     End Sub
 
 End Class

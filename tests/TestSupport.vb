@@ -1,5 +1,3 @@
-Imports Dropbox_Folder_Sync
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>

@@ -68,6 +68,7 @@ Public Class DFS
             Updater.check_update()
             processCommandLine()
             Application.Exit()
+            Return
         End If
 
         Me.Show()
@@ -77,7 +78,7 @@ Public Class DFS
 
     Private Sub processCommandLine()
         'We have a command line command to process
-        If (argc > 1) Then
+        If (argc > 2) Then
             CheckAndRaisePrivileges()
 
             ' Equals is case-sensitive, so only the exact lowercase words are accepted.

@@ -75,14 +75,18 @@ Module Helper_Module
             myRequest.Timeout = 10000
             Dim myStreamReader As StreamReader
             Dim myResponse As WebResponse = myRequest.GetResponse
-            Dim myResponseStream As Stream = myResponse.GetResponseStream
-            myStreamReader = New StreamReader(myResponseStream)
+            Try
+                Dim myResponseStream As Stream = myResponse.GetResponseStream
+                myStreamReader = New StreamReader(myResponseStream)
 
-            _HTMLCode = myStreamReader.ReadToEnd
+                _HTMLCode = myStreamReader.ReadToEnd
 
-            myStreamReader.Close()
-            myResponseStream.Close()
-            myResponse.Close()
+                myStreamReader.Close()
+                myResponseStream.Close()
+            Finally
+                ' Closing the response also closes its stream, so a failed read releases the connection.
+                myResponse.Close()
+            End Try
 
         Catch ex As Exception
             Console.WriteLine("Exception caught in process: {0}", ex.ToString())

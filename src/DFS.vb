@@ -97,7 +97,7 @@ Public Class DFS
     End Sub
 
     Private Sub CheckPendingJobs()
-        If ((PendingDropboxLocation)) Then
+        If PendingDropboxLocation Then
             ' Cleared before processCommandLine because that closes the form, and FormClosing
             ' calls back into this method.
             PendingDropboxLocation = False
@@ -186,7 +186,7 @@ Public Class DFS
 
 CheckPrivilege:
         'Raise user privileges to admin if needed
-        If System.Environment.OSVersion.Version.Major >= 6 Then
+        If UAC.VistaSecurity.IsVistaOrHigher() Then
             If Not UAC.VistaSecurity.IsAdmin() Then
                 helper.UpdateLog("raiseprivileges", args(1), "", "")
                 UAC.VistaSecurity.RestartElevated()

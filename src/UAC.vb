@@ -81,10 +81,9 @@ Public NotInheritable Class VistaSecurity
 		End If
 		' The runas verb raises the elevation prompt and needs UseShellExecute.
 		startInfo.Verb = "runas"
-		Dim p As Process
 
 		Try
-			p = Process.Start(startInfo)
+			Process.Start(startInfo)
 		Catch ex As Win32Exception
 			Application.Exit()
 		End Try

@@ -98,8 +98,8 @@ Module FileOps
     ''' </summary>
     Public Function IsNetworkDrive(dirpath As String) As Boolean
         Try
-            Dim DropboxPathDriveInfo As System.IO.DriveInfo = My.Computer.FileSystem.GetDriveInfo(dirpath)
-            If DropboxPathDriveInfo.DriveType.Equals(IO.DriveType.Network) Then Return True Else Return False
+            Dim DirPathDriveInfo As System.IO.DriveInfo = My.Computer.FileSystem.GetDriveInfo(dirpath)
+            If DirPathDriveInfo.DriveType.Equals(IO.DriveType.Network) Then Return True Else Return False
         Catch ex As Exception
             Return True
         End Try
@@ -107,9 +107,9 @@ Module FileOps
 
     Public Function IsNTFS(dirpath As String) As Boolean
         Try
-            Dim DropboxPathDriveInfo As System.IO.DriveInfo = My.Computer.FileSystem.GetDriveInfo(dirpath)
+            Dim DirPathDriveInfo As System.IO.DriveInfo = My.Computer.FileSystem.GetDriveInfo(dirpath)
             ' Compared case-sensitively to "NTFS"; any error yields False.
-            If DropboxPathDriveInfo.DriveFormat.Equals("NTFS") Then Return True Else Return False
+            If DirPathDriveInfo.DriveFormat.Equals("NTFS") Then Return True Else Return False
         Catch ex As Exception
             Return False
         End Try

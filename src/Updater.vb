@@ -27,17 +27,17 @@ Public Class Updater
 		End SyncLock
 	End Function
 	Public Shared Sub check_update()
-		Dim _latest_version As Threading.Thread
-		_latest_version = New Threading.Thread(AddressOf fetch_update_page)
-		_latest_version.Start()
+		Dim fetch_thread As Threading.Thread
+		fetch_thread = New Threading.Thread(AddressOf fetch_update_page)
+		fetch_thread.Start()
 	End Sub
 
 	Private Shared Sub fetch_update_page()
-		Dim update_url As String = Nothing
+		Dim latest_version As String = Nothing
 		' A Nothing result leaves the stored setting unchanged.
-		update_url = Helper_Module.DownloadHTMLPage("http://updates.example/dfs-latest")
-		If update_url IsNot Nothing Then
-			GetInstance.setLatestVersion(update_url)
+		latest_version = Helper_Module.DownloadHTMLPage("http://updates.example/dfs-latest")
+		If latest_version IsNot Nothing Then
+			GetInstance.setLatestVersion(latest_version)
 		End If
 	End Sub
 	
